@@ -11,7 +11,7 @@ Public Class GaleriePropertyClass
     Dim m_resMan As New System.Resources.ResourceManager("DormeLin.strings", _
          System.Reflection.Assembly.GetExecutingAssembly)
 
-    Protected m_gal As OBJGal
+    Friend m_gal As OBJGal
 
     Public Sub New(ByVal objet As LMHypKernelWrp11.CLMObject, ByVal manobjet As KernelManageObject.CLMManageObject)
 
@@ -70,8 +70,48 @@ Public Class GaleriePropertyClass
     ''' Display style choices, taken from the DormeLin.strings resources in this order: mosaic, then
     ''' slideshow.
     ''' </summary>
-    Dim m_galStyleChoice() As String = {m_resMan.GetString("RES_MOSAIC"), m_resMan.GetString("RES_SLIDE")}
-    Dim m_delayChoice() As String = {"2", "5", "10", "20"}
+    Friend m_galStyleChoice() As String = {m_resMan.GetString("RES_MOSAIC"), m_resMan.GetString("RES_SLIDE")}
+    Friend m_delayChoice() As String = {"2", "5", "10", "20"}
+
+    ''' <summary>The display style, by its name in m_galStyleChoice.</summary>
+    <System.ComponentModel.TypeConverter(GetType(galStyleChoice))> _
+    Public Property GalleryStyle() As String
+        Get
+            Return m_galStyleChoice(m_gal.galStyle)
+        End Get
+        Set(ByVal value As String)
+            m_kernel.PushUndoModifyObject(m_object, False)
+            m_gal.galStyle = Array.IndexOf(m_galStyleChoice, value)
+            m_kernel.ReflectPropertyChange(m_object.objectname)
+        End Set
+    End Property
+
+    ''' <summary>The slide delay in seconds; OBJGal keeps it in milliseconds.</summary>
+    <System.ComponentModel.TypeConverter(GetType(delayChoice))> _
+    Public Property SlideDelay() As String
+        Get
+            Return CStr(m_gal.delay / 1000)
+        End Get
+        Set(ByVal value As String)
+            m_kernel.PushUndoModifyObject(m_object, False)
+            m_gal.delay = CInt(value) * 1000
+            m_kernel.ReflectPropertyChange(m_object.objectname)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The pictures, edited in CImageFilenamesEditor's drop-down, which pushes its own undo point;
+    ''' the value set afterwards only redraws the object.
+    ''' </summary>
+    <System.ComponentModel.Editor(GetType(CImageFilenamesEditor), GetType(System.Drawing.Design.UITypeEditor))> _
+    Public Property Pictures() As String
+        Get
+            Return CStr(m_gal.GetImageCount())
+        End Get
+        Set(ByVal value As String)
+            m_kernel.ReflectPropertyChange(m_object.objectname)
+        End Set
+    End Property
 
 #End Region
 #Region "LibValues"

@@ -350,7 +350,7 @@ Public Class OBJGal
             Dim text As String = m_ResMan.GetString("RES_MULTIPAGE_CONTROLS")
             Dim strSize As Drawing.SizeF = graf.MeasureString(text, ft)
 
-            TextRenderer.DrawText(graf, text, ft, New Point(xi + wi / 2 - strSize.Width / 2, yi + hi - Me.GetControlHeight(False) + 5), Color.Black)
+            TextRenderer.DrawText(graf, text, ft, New Point(xi + wi / 2 - strSize.Width / 2, yi + hi - Me.GetControlHeight(True) + 5), Color.Black)
         End If
     End Sub
 

@@ -250,6 +250,7 @@ Public Class UCImageList : Inherits System.Windows.Forms.UserControl
         Dim anEffectApp As Integer()
         Dim asEffectApp As String()
         m_kernel.GetListEffectApp(anEffectApp, asEffectApp)
+        cboApparitionEffect.Items.Clear()
         For i = 0 To UBound(anEffectApp)
             ' Effect ids 1 to 15, 23, 28 and 29 are kept out of the combo, so GetEffectText finds
             ' no text for them.
