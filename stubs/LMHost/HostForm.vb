@@ -48,10 +48,12 @@ Public Class HostForm
 
     ''' <summary>Shows the object anew: its tab page, its properties and its preview.</summary>
     Public Sub ShowObject()
+        GalleryTab.Controls.Clear()
         Page.Gallery.ShowTabElement(GalleryTab)
         Dim props As ClassBasePropertiesObject = Page.Gallery.GetPropertyClass()
         props.m_propertygrid = Grid
         Grid.SelectedObject = props
+        Grid.Refresh()
         Preview.Invalidate()
     End Sub
 
