@@ -22,8 +22,6 @@ Namespace LMHypKernelWrp11
         Public WebPath As String
         ''' <summary>Version of the page being read, as the page file gives it.</summary>
         Public CurPageVersion As String = "8.1.0.0"
-        ''' <summary>The user's language setting; empty takes the culture's.</summary>
-        Public ApplicationLanguage As String = ""
 
         Public Event PropertyChanged(ByVal objectname As String)
         Public Event UndoDone(ByVal obj As CLMObject)
@@ -117,13 +115,16 @@ Namespace LMHypKernelWrp11
             Return s_effects(EffectRow(0, CStr(effectid)), 3)
         End Function
 
+        ''' <summary>The user interface's culture as a tag with a hyphen; en-US where it has none.</summary>
         Public Sub GetAppliactionLanguage(ByRef lang As String)
-            lang = ApplicationLanguage
-            If lang = "" Then lang = CultureInfo.CurrentUICulture.Name
+            lang = CultureInfo.CurrentUICulture.Name
             If Not lang.Contains("-") Then lang = "en-US"
         End Sub
 
-        ''' <summary>Keeps a copy of the object's state: a new object of its class filled by CopyFrom.</summary>
+        ''' <summary>
+        ''' Keeps a copy of the object's state: a new object of its class filled by CopyFrom. The
+        ''' plug-in's dialog editor passes True and its tab False; the stand-in keeps both alike.
+        ''' </summary>
         Public Sub PushUndoModifyObject(ByVal obj As CLMObject, ByVal fromDialog As Boolean)
             Dim copy As CLMManageObject = Activator.CreateInstance(obj.m_manageobject.GetType())
             copy.CopyFrom(obj.m_manageobject)

@@ -8,8 +8,8 @@ Namespace LMWebCreatorKernelRes11
     Public Class ClassOpenFile
         Public m_kernel As CLMKernel
 
-        ''' <summary>Asks for image files; Nothing when the user cancels.</summary>
-        Public Function GetImageFiles(ByVal owner As IWin32Window, ByVal folder As String, ByVal multiSelect As Boolean, ByVal fourth As Boolean) As String()
+        ''' <summary>Asks for image files, from the site folder unless given one; Nothing when the user cancels. The last flag is not used by the stand-in.</summary>
+        Public Function GetImageFiles(ByVal owner As IWin32Window, ByVal folder As String, ByVal multiSelect As Boolean, ByVal reserved As Boolean) As String()
             Using dlg As New OpenFileDialog
                 dlg.Filter = "Images|*.jpg;*.jpeg;*.png;*.gif;*.bmp|All files|*.*"
                 dlg.Multiselect = multiSelect
