@@ -155,11 +155,11 @@ Public Class UCImageList : Inherits System.Windows.Forms.UserControl
         Dim iNewIndex As Integer = li.Index - 1
         ' The top row cannot move up; this guard holds even if the button state is stale.
         If iNewIndex < 0 Then Exit Sub
+        RaiseEvent GalWillChange()
+        gal.MoveUp(iOldIndex)
         li.Remove()
         ListView1.Items.Insert(iNewIndex, li)
         li.Focused = True
-        RaiseEvent GalWillChange()
-        gal.MoveUp(iOldIndex)
         CheckControlContext()
         RaiseEvent ContentsChanged()
     End Sub
@@ -172,11 +172,11 @@ Public Class UCImageList : Inherits System.Windows.Forms.UserControl
         Dim iNewIndex As Integer = li.Index + 1
         ' The last row cannot move down.
         If iNewIndex > ListView1.Items.Count - 1 Then Exit Sub
+        RaiseEvent GalWillChange()
+        gal.MoveDown(iOldIndex)
         li.Remove()
         ListView1.Items.Insert(iNewIndex, li)
         li.Focused = True
-        RaiseEvent GalWillChange()
-        gal.MoveDown(iOldIndex)
         CheckControlContext()
         RaiseEvent ContentsChanged()
     End Sub

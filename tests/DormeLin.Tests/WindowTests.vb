@@ -11,8 +11,12 @@ Public Class WindowTests
     End Function
 
     Private Shared Sub SelectRows(ByVal form As HostForm, ByVal ParamArray rows As Integer())
+        ' Rows are let go before others are taken, as a click does, so no two are ever selected by the way.
         For Each item As ListViewItem In List(form).ListView1.Items
-            item.Selected = Array.IndexOf(rows, item.Index) >= 0
+            If Array.IndexOf(rows, item.Index) < 0 Then item.Selected = False
+        Next
+        For Each row As Integer In rows
+            List(form).ListView1.Items(row).Selected = True
         Next
         Application.DoEvents()
     End Sub
@@ -50,18 +54,36 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub UpAndDownMoveThePictureAndFollowItsPlace()
+    Public Sub UpAndDownMoveThePictureWithItsDescriptionAndEffect()
         Dim page As HostPage = PageWithPictures(Color.Red, Color.Green)
         Using form As HostForm = OpenWindow(page)
-            SelectRows(form, 1)
-            Assert.False(List(form).ButDown.Enabled)
-            List(form).ButUp.PerformClick()
-            Assert.EndsWith("p1.png", Gal(page).m_images(0).webfilename)
-            Assert.Equal("p1.png", List(form).ListView1.Items(0).Text)
+            Dim l As UCImageList = List(form)
+            For Each row As Integer In {0, 1}
+                SelectRows(form, row)
+                l.TextDescription.Text = "picture " & row
+                Raise(l.TextDescription, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                l.cboApparitionEffect.SelectedIndex = row + 1
+            Next
+            Dim effects As Integer() = {Gal(page).m_images(0).effectid, Gal(page).m_images(1).effectid}
+            Assert.NotEqual(effects(0), effects(1))
+            Dim inOrder As Action(Of Integer()) = Sub(order)
+                                                      For i As Integer = 0 To 1
+                                                          Dim n As Integer = order(i)
+                                                          Assert.EndsWith("p" & n & ".png", Gal(page).m_images(i).webfilename)
+                                                          Assert.Equal("picture " & n, Gal(page).m_images(i).description)
+                                                          Assert.Equal(effects(n), Gal(page).m_images(i).effectid)
+                                                          Assert.Equal({"p" & n & ".png", "picture " & n}, {l.ListView1.Items(i).Text, l.ListView1.Items(i).SubItems(1).Text})
+                                                      Next
+                                                  End Sub
             SelectRows(form, 0)
-            Assert.False(List(form).ButUp.Enabled)
-            List(form).ButDown.PerformClick()
-            Assert.EndsWith("p0.png", Gal(page).m_images(0).webfilename)
+            Assert.False(l.ButUp.Enabled)
+            l.ButDown.PerformClick()
+            inOrder({1, 0})
+            Assert.False(l.ButDown.Enabled)
+            l.ButUp.PerformClick()
+            inOrder({0, 1})
+            l.ButDown.PerformClick()
+            inOrder({1, 0})
         End Using
     End Sub
 
