@@ -52,6 +52,8 @@ Public Class HostForm
         Page.Gallery.ShowTabElement(GalleryTab)
         Dim props As ClassBasePropertiesObject = Page.Gallery.GetPropertyClass()
         props.m_propertygrid = Grid
+        ' A value set in the grid shows the object anew, as after an undo.
+        AddHandler props.ValueSet, AddressOf ShowObject
         Grid.SelectedObject = props
         Grid.Refresh()
         Preview.Invalidate()

@@ -49,6 +49,16 @@ Namespace LMWebCreatorKernelRes11
         Public m_kernel As CLMKernel
         Public m_propertygrid As PropertyGrid
 
+        ''' <summary>
+        ''' Raised after the grid sets a property. Mono's grid raises PropertyValueChanged only when
+        ''' the value reads back as it was set, which a drop-down editor's answer need not do.
+        ''' </summary>
+        Public Event ValueSet()
+
+        Friend Sub OnValueSet()
+            RaiseEvent ValueSet()
+        End Sub
+
         Public Sub SetObjectBase(ByVal obj As CLMObject)
             m_object = obj
             obj.GetKernel(m_kernel)
@@ -190,6 +200,7 @@ Namespace LMWebCreatorKernelRes11
 
         Public Overrides Sub SetValue(ByVal component As Object, ByVal value As Object)
             m_BasePropertyDescriptor.SetValue(component, value)
+            CType(component, ClassBasePropertiesObject).OnValueSet()
         End Sub
 
         Public Overrides Function ShouldSerializeValue(ByVal component As Object) As Boolean

@@ -67,10 +67,19 @@ Public Class GridTests
         Dim page As HostPage = PageWithPictures(Color.Red, Color.Green, Color.Blue)
         Using form As HostForm = OpenWindow(page)
             Dim view As Object = GetType(PropertyGrid).GetField("property_grid_view", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form.Grid)
-            Dim pictures As GridItem = Entries(form)("Pictures")
-            Dim edit As Action = Sub() pictures.GetType().GetMethod("EditValue", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pictures, {view})
+            Dim edit As Action = Sub()
+                                     Dim pictures As GridItem = Entries(form)("Pictures")
+                                     pictures.GetType().GetMethod("EditValue", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pictures, {view})
+                                 End Sub
             WithDialogs(edit, DeleteFirstThen(True))
             Assert.Equal(2, Gal(page).GetImageCount())
+            ' The gallery's tab shows the pictures as they now are, and an edit there goes to the one it shows.
+            Dim list As UCImageList = Tab(form).UcImageList1
+            Assert.Equal({"p1.png", "p2.png"}, list.ListView1.Items.Cast(Of ListViewItem).Select(Function(row) row.Text))
+            list.ListView1.Items(0).Selected = True
+            list.TextDescription.Text = "X"
+            Raise(list.TextDescription, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+            Assert.Equal({"X", "p2.png"}, {Gal(page).m_images(0).description, Gal(page).m_images(1).description})
             WithDialogs(edit, DeleteFirstThen(False))
             Assert.Equal(2, Gal(page).GetImageCount())
             Assert.EndsWith("p1.png", Gal(page).m_images(0).webfilename)
