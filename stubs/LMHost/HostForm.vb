@@ -35,6 +35,8 @@ Public Class HostForm
         Controls.AddRange({Preview, Tabs, Grid, Thumbnail})
         AddHandler Page.Kernel.PropertyChanged, AddressOf Redraw
         AddHandler Page.Kernel.UndoDone, Sub(obj) ShowObject()
+        ' A value set in the grid shows the object anew, as after an undo.
+        AddHandler CType(Page.Gallery.GetPropertyClass(), ClassBasePropertiesObject).ValueSet, AddressOf ShowObject
         If Not Page.Open() Then MessageBox.Show("The page " & Page.PageFile & " could not be read.", Text)
         Dim bmp As New Bitmap(Thumbnail.Width, Thumbnail.Height)
         Using g As Graphics = Graphics.FromImage(bmp)
@@ -52,8 +54,6 @@ Public Class HostForm
         Page.Gallery.ShowTabElement(GalleryTab)
         Dim props As ClassBasePropertiesObject = Page.Gallery.GetPropertyClass()
         props.m_propertygrid = Grid
-        ' A value set in the grid shows the object anew, as after an undo.
-        AddHandler props.ValueSet, AddressOf ShowObject
         Grid.SelectedObject = props
         Grid.Refresh()
         Preview.Invalidate()
