@@ -41,6 +41,7 @@ Public Class CImageFilenamesEditor
         If dlgFData.DialogResult <> Windows.Forms.DialogResult.OK Then
             obj.m_kernel.UndoClick()
         End If
+        dlgFData.Dispose()
 
         ' Always returns an empty string, whatever was chosen.
         o = ""

@@ -242,8 +242,9 @@ Public Class OBJGal
 
         Dim pen1 As Pen = New Pen(Color.Black)
         pen1.DashStyle = Drawing2D.DashStyle.Dot
-        If Me.ShowFriseThumbnail Then graf.DrawLine(pen1, xi + m_rectSlideFrise.Left, yi + m_rectSlideFrise.Top, m_rectSlideFrise.Width, m_rectSlideFrise.Top)
-        If Me.ShowDescription Then graf.DrawLine(pen1, xi + m_rectSlideDesc.Left, yi + m_rectSlideDesc.Top, m_rectSlideDesc.Width, m_rectSlideDesc.Top)
+        If Me.ShowFriseThumbnail Then graf.DrawLine(pen1, m_rectSlideFrise.Left, m_rectSlideFrise.Top, m_rectSlideFrise.Right, m_rectSlideFrise.Top)
+        If Me.ShowDescription Then graf.DrawLine(pen1, m_rectSlideDesc.Left, m_rectSlideDesc.Top, m_rectSlideDesc.Right, m_rectSlideDesc.Top)
+        pen1.Dispose()
         If (m_images.Count <= 0) Then Exit Sub
 
         Dim imgHeight As Double = wi * 3 / 4
@@ -271,7 +272,7 @@ Public Class OBJGal
         ' With AllowStretch the first image fills the slide area and ignores its aspect ratio.
         ' Otherwise it is placed in the rectangle GetBmpBestFitRect returns.
         If (Me.AllowStretch) Then
-            bmp.Draw(graf, xi + m_rectSlide.X, yi + m_rectSlide.Y, m_rectSlide.Width, m_rectSlide.Height)
+            bmp.Draw(graf, m_rectSlide.X, m_rectSlide.Y, m_rectSlide.Width, m_rectSlide.Height)
         Else
             Dim rect As Rectangle = New Rectangle
             bmp.GetBmpBestFitRect(m_rectSlide.Width, m_rectSlide.Height, rect)
@@ -286,6 +287,7 @@ Public Class OBJGal
             Dim strSize As Drawing.SizeF = graf.MeasureString(currImage.description, ft)
 
             TextRenderer.DrawText(graf, currImage.description, ft, New Point(Int(xi + wi / 2 - strSize.Width / 2), yi + hi - Me.GetControlHeight(False) + 5 - Me.GetFriseThumbnailHeight), Color.Black, TextFormatFlags.NoPrefix)
+            ft.Dispose()
         End If
 
         If Me.ShowFriseThumbnail Then
@@ -311,6 +313,7 @@ Public Class OBJGal
         Dim pen1 As Pen = New Pen(Color.Black)
         pen1.DashStyle = Drawing2D.DashStyle.Dot
         If Me.ShowMultipage Then graf.DrawLine(pen1, xi, yi + hi - Me.GetControlHeight(True), xi + wi, yi + hi - Me.GetControlHeight(True))
+        pen1.Dispose()
 
         Dim height As Integer = hi - Me.GetControlHeight(True)
         ' Each cell is a 100x75 thumbnail plus a 5 px gap. Adding 5 to the height lets the last
@@ -351,6 +354,7 @@ Public Class OBJGal
             Dim strSize As Drawing.SizeF = graf.MeasureString(text, ft)
 
             TextRenderer.DrawText(graf, text, ft, New Point(xi + wi / 2 - strSize.Width / 2, yi + hi - Me.GetControlHeight(True) + 5), Color.Black)
+            ft.Dispose()
         End If
     End Sub
 
@@ -358,6 +362,7 @@ Public Class OBJGal
         Dim pen1 As Pen = New Pen(Color.Black)
         pen1.DashStyle = Drawing2D.DashStyle.Dot
         graf.DrawRectangle(pen1, xi, yi, wi - 1, hi - 1)
+        pen1.Dispose()
     End Sub
     Public Overrides Sub Draw(ByVal graf As System.Drawing.Graphics, ByVal xi As Integer, ByVal yi As Integer, ByVal wi As Integer, ByVal hi As Integer)
         ' The rectangles are recalculated before drawing because DrawSlide and DrawMosaic read
@@ -430,8 +435,9 @@ Public Class OBJGal
             webfilename = m_kernel.FileToRelatifPathWeb(webfilename)
             Dim l_filterpack = m_kernel.EffectIdFunctionName(currImage.effectid)
             ' l_filterpack is written without quotes, so it goes into the script as an expression.
-            ' Double quotes in the description are escaped so the string literal stays closed.
-            fio.WriteString("Photos[" + CStr(i) + "]= new Photo(""" + thumbfilename + """,""" + webfilename + """," + CStr(widthImage) + "," + CStr(heightImage) + ",""" + currImage.description.Replace("""", "\""") + """," + l_filterpack + ");")
+            ' Backslashes, double quotes and line breaks in the description are escaped so the
+            ' string literal stays closed and reads back as typed.
+            fio.WriteString("Photos[" + CStr(i) + "]= new Photo(""" + thumbfilename + """,""" + webfilename + """," + CStr(widthImage) + "," + CStr(heightImage) + ",""" + currImage.description.Replace("\", "\\").Replace("""", "\""").Replace(vbCr, "\r").Replace(vbLf, "\n") + """," + l_filterpack + ");")
             bmp.Clear()
             bmp = Nothing
         Next
@@ -717,9 +723,10 @@ Public Class OBJGal
             Dim i = 1
             Dim l_finalname As String = l_webFilename
 
-            ' A taken name gets _1, _2 and so on until the name is free.
-            While IO.File.Exists(l_finalname)
-                l_finalname = l_pagepath + l_rootFilename + "_" + CStr(i) + ".jpg"
+            ' A taken name gets _1, _2 and so on, with the web file's extension, until the name and
+            ' its thumbnail's name are free.
+            While IO.File.Exists(l_finalname) Or IO.File.Exists(l_finalname.Substring(0, l_finalname.LastIndexOf(".")) + "_thumb.jpg")
+                l_finalname = l_pagepath + l_rootFilename + "_" + CStr(i) + IO.Path.GetExtension(l_webFilename)
                 i = i + 1
             End While
 

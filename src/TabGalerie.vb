@@ -94,8 +94,9 @@ Public Class TabGalerie
         m_kernel.PushUndoModifyObject(m_objwrp, False)
     End Sub
     Private Sub radMosaic_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radMosaic.CheckedChanged
-        ' CheckedChanged also fires when this button is unchecked by its sibling, so switching
-        ' layout runs both radio handlers.
+        ' CheckedChanged also fires when this button is unchecked by its sibling, so each radio
+        ' handler acts only for the button that is now checked.
+        If Not radMosaic.Checked Then Exit Sub
         If Not m_blnInitDone Then Exit Sub
         If (m_gal Is Nothing) Then Exit Sub
         ' The undo entry is pushed before the property changes so the snapshot holds the old
@@ -106,6 +107,7 @@ Public Class TabGalerie
         m_kernel.ReflectPropertyChange(m_objwrp.objectname)
     End Sub
     Private Sub radSlide_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radSlide.CheckedChanged
+        If Not radSlide.Checked Then Exit Sub
         If Not m_blnInitDone Then Exit Sub
         If (m_gal Is Nothing) Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)

@@ -61,6 +61,7 @@ Public Class UCImageList : Inherits System.Windows.Forms.UserControl
         Dim d As FormImageSize
         d = New FormImageSize(m_kernel)
         d.ShowDialog()
+        d.Dispose()
         ' Cancelling the size dialog returns before GalWillChange, so the host gets no event.
         If d.DialogResult = DialogResult.Cancel Then Exit Sub
 
@@ -225,7 +226,9 @@ Public Class UCImageList : Inherits System.Windows.Forms.UserControl
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
         CheckControlContext()
-        If ListView1.SelectedItems.Count = 0 Then Exit Sub
+        ' Only a single row is shown in the boxes; with several rows the combo keeps its entry, so
+        ' a selection alone writes no effect to them.
+        If ListView1.SelectedItems.Count <> 1 Then Exit Sub
         m_li_currentimage = ListView1.SelectedItems(0)
         TextDescription.Text = m_li_currentimage.SubItems(1).Text
         ' Setting SelectedIndex runs cboApparitionEffect_SelectedIndexChanged, which raises

@@ -86,7 +86,10 @@ Public Class PageFileTests
         Dim first As String = Gal(page).AddImageFile(source, 0)
         Dim second As String = Gal(page).AddImageFile(MakePicture(NewSite(), "my_pic.png", 80, 60, Color.Blue), 0)
         Assert.Equal(Slashed(page.Kernel.WebPath & "photos/my_pic.png"), Slashed(first))
-        Assert.Equal(Slashed(page.Kernel.WebPath & "photos/my_pic_1.jpg"), Slashed(second))
+        Assert.Equal(Slashed(page.Kernel.WebPath & "photos/my_pic_1.png"), Slashed(second))
+        ' Another format under a taken name leaves the thumbnails of the others as they are.
+        Dim third As String = Gal(page).AddImageFile(MakePicture(NewSite(), "my_pic.jpg", 80, 60, Color.Green), 0)
+        Assert.Equal(Slashed(page.Kernel.WebPath & "photos/my_pic_2.jpg"), Slashed(third))
         Assert.Equal(File.ReadAllBytes(source), File.ReadAllBytes(first))
         Assert.Equal(New Size(100, 75), PictureSize(page.Kernel.WebPath & "photos/my_pic_thumb.jpg"))
     End Sub

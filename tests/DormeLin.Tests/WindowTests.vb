@@ -113,7 +113,13 @@ Public Class WindowTests
                 names.Add(item.ToString())
             Next
             Assert.Equal({"None", "Fade in", "Slide from left", "Slide from right", "Zoom in", "Slide from top"}, names)
-            SelectRows(form, 0, 1)
+            SelectRows(form, 1)
+            combo.SelectedIndex = names.IndexOf("Fade in")
+            Dim chosen As Integer() = {Gal(page).m_images(0).effectid, Gal(page).m_images(1).effectid}
+            Assert.NotEqual(chosen(0), chosen(1))
+            ' Taking a second row into the selection changes no picture's effect.
+            SelectRows(form, 1, 0)
+            Assert.Equal(chosen, {Gal(page).m_images(0).effectid, Gal(page).m_images(1).effectid})
             combo.SelectedIndex = names.IndexOf("Zoom in")
             Assert.Equal({19, 19}, {Gal(page).m_images(0).effectid, Gal(page).m_images(1).effectid})
             Assert.Equal("Zoom in", List(form).ListView1.Items(1).SubItems(2).Text)
@@ -179,6 +185,12 @@ Public Class WindowTests
             For Each p As Point In {New Point(250, 150), New Point(50, 360)}
                 Assert.True(bmp.GetPixel(p.X, p.Y).R > 200 And bmp.GetPixel(p.X, p.Y).G < 50)
             Next
+        End Using
+        ' A stretched slide fills the object's own area, wherever the object stands.
+        g.AllowStretch = True
+        Using bmp As New Bitmap(500, 400), gr As Graphics = Graphics.FromImage(bmp)
+            page.Gallery.Draw(gr, 100, 50, 300, 300)
+            Assert.True(bmp.GetPixel(110, 60).R > 200 And bmp.GetPixel(110, 60).G < 50)
         End Using
     End Sub
 
