@@ -88,7 +88,7 @@ Public Class OBJGal
             ' Delays under 50 are taken as seconds and turned into milliseconds, so 4 becomes
             ' 4000. Save never writes less than 50, so a value written by Save loads back
             ' unchanged.
-            If Me.delay < 50 Then Me.delay = Me.delay * 1000 Else
+            If Me.delay < 50 Then Me.delay = Me.delay * 1000
             ' The third field is read for every page version. It only sets ShowFriseThumbnail from
             ' 8.0 on; older pages keep the default.
             fio.LoadStringW(lbuf)
@@ -247,27 +247,9 @@ Public Class OBJGal
         pen1.Dispose()
         If (m_images.Count <= 0) Then Exit Sub
 
-        Dim imgHeight As Double = wi * 3 / 4
         Dim currImage As GalImage = m_images(0)
         Dim bmp As CBmp = New CBmp(currImage.webfilename)
         If Not bmp.Active Then Exit Sub
-        Dim widthImage As Integer = bmp.Width
-        Dim heightImage As Integer = bmp.Height
-
-
-        Dim widthZone As Integer = wi
-        Dim heightZone As Integer = imgHeight
-        Dim xZone As Integer = xi
-        Dim yZone As Integer = yi
-        Dim wZone As Integer = wi
-        Dim hZone As Integer = hi - m_rectSlideFrise.Height - m_rectSlideDesc.Height
-        If (widthZone / widthImage >= heightZone / heightImage) Then
-            wZone = heightZone * widthImage / heightImage
-            xZone = xi + (widthZone - wZone) / 2
-        Else
-            hZone = widthZone * heightImage / widthImage
-            yZone = yi + (heightZone - hZone) / 2
-        End If
 
         ' With AllowStretch the first image fills the slide area and ignores its aspect ratio.
         ' Otherwise it is placed in the rectangle GetBmpBestFitRect returns.
@@ -279,9 +261,6 @@ Public Class OBJGal
             bmp.Draw(graf, xi + rect.X, yi + rect.Y, rect.Width, rect.Height)
         End If
 
-        Dim arrowWidth As Integer = 250
-        Dim arrowHeight As Integer = 0
-        Dim yArrow As Integer = 0
         If Me.ShowDescription Then
             Dim ft As Font = New Font("Arial", 14, FontStyle.Regular, GraphicsUnit.Pixel)
             Dim strSize As Drawing.SizeF = graf.MeasureString(currImage.description, ft)
@@ -293,8 +272,8 @@ Public Class OBJGal
         If Me.ShowFriseThumbnail Then
             ' Top of the thumbnail strip. The strip is 100x75 thumbnails placed every 106 px, and
             ' the loop also stops once i*100 reaches the width.
-            imgHeight = yi + hi - Me.GetFriseThumbnailHeight
-            If Me.ShowMultipage And Not Me.ShowDescription Then imgHeight -= Me.GetControlHeight(False)
+            Dim yFrise As Integer = yi + hi - Me.GetFriseThumbnailHeight
+            If Me.ShowMultipage And Not Me.ShowDescription Then yFrise -= Me.GetControlHeight(False)
 
             Dim i As Integer = 0
             While (i * 100) < wi And i < m_images.Count
@@ -303,7 +282,7 @@ Public Class OBJGal
                 ' An unreadable thumbnail stops the strip at that point. The main image and
                 ' description are already drawn.
                 If Not bmp.Active Then Exit Sub
-                bmp.Draw(graf, xi + i * 100 + i * 6 + 1, imgHeight, 100, 75)
+                bmp.Draw(graf, xi + i * 100 + i * 6 + 1, yFrise, 100, 75)
                 i = i + 1
             End While
         End If
@@ -319,16 +298,16 @@ Public Class OBJGal
         ' Each cell is a 100x75 thumbnail plus a 5 px gap. Adding 5 to the height lets the last
         ' row fit without its trailing gap. For 500x368 this gives 4 columns and 4 rows, and the
         ' grid is centred with xOffset (500-420)/2 = 40.
-        Dim nbArrowsX As Integer = Int(wi / 105)
-        Dim nbArrowsY As Integer = Int((height + 5) / 80)
-        Dim arrows As Integer = 0
+        Dim nbColumns As Integer = Int(wi / 105)
+        Dim nbRows As Integer = Int((height + 5) / 80)
+        Dim imageIndex As Integer = 0
 
-        Dim xOffset As Integer = Int((wi - (105 * nbArrowsX)) / 2)
+        Dim xOffset As Integer = Int((wi - (105 * nbColumns)) / 2)
         Dim j As Integer = 0
-        While j < nbArrowsY And arrows < m_images.Count
+        While j < nbRows And imageIndex < m_images.Count
             Dim i As Integer = 0
-            While i < nbArrowsX And arrows < m_images.Count
-                Dim currImage As GalImage = m_images(arrows)
+            While i < nbColumns And imageIndex < m_images.Count
+                Dim currImage As GalImage = m_images(imageIndex)
                 Dim bmp As CBmp = New CBmp(currImage.thumbfilename)
                 ' An unreadable thumbnail ends the whole preview, including the multipage label
                 ' below.
@@ -342,7 +321,7 @@ Public Class OBJGal
 
                 bmp.Draw(graf, x + xOffset + xi + i * 100 + i * 5 + 3, y + yi + j * 75 + j * 5 + 1, widthImage, heightImage)
 
-                arrows = arrows + 1
+                imageIndex = imageIndex + 1
                 i = i + 1
             End While
             j = j + 1
@@ -562,7 +541,7 @@ Public Class OBJGal
 #End Region
 
 
-#Region "DynamicButtons"
+#Region "GalImage"
 
     Public Class GalImage
         Public description As String
@@ -586,7 +565,6 @@ Public Class OBJGal
         Dim l_respathup As String
         Dim l_newname As String
         Dim l_newpath As String
-        Dim l_miss = 0
 
         For i As Integer = m_images.Count - 1 To 0 Step -1
             Dim image As GalImage = m_images(i)
@@ -624,8 +602,6 @@ Public Class OBJGal
 
                 End If
             End If
-
-            If (Not IO.File.Exists(image.webfilename)) Then l_miss = l_miss + 1
 
             Dim thumbexists As Boolean = System.IO.File.Exists(image.thumbfilename)
 
@@ -768,7 +744,6 @@ Public Class OBJGal
         End If
 
 
-        Dim idx As Integer = m_images.Count
         Dim currImage As GalImage = New GalImage
         ' The default description is the file name with its final extension.
         currImage.description = l_rootFilename + l_extension
