@@ -16,7 +16,6 @@ Public Class CImageFilenamesEditor
     End Function
 
     Public Overloads Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As System.IServiceProvider, ByVal value As Object) As Object
-        Dim o As Object
         Dim edSvc As System.Windows.Forms.Design.IWindowsFormsEditorService = provider.GetService(GetType(System.Windows.Forms.Design.IWindowsFormsEditorService))
 
         Dim obj As DormeLin.GaleriePropertyClass = context.Instance
@@ -44,8 +43,7 @@ Public Class CImageFilenamesEditor
         dlgFData.Dispose()
 
         ' Always returns an empty string, whatever was chosen.
-        o = ""
-        Return o
+        Return ""
 
     End Function
 

@@ -134,7 +134,7 @@ Public Class TabGalerie
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         m_gal.AutoStartSlideshow = CheckAutoStart.Checked
     End Sub
-    Private Sub CheckCheckMultipage_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckMultipage.CheckedChanged
+    Private Sub CheckMultipage_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckMultipage.CheckedChanged
         If Not m_blnInitDone Then Exit Sub
         If (m_gal Is Nothing) Then Exit Sub
         m_kernel.PushUndoModifyObject(m_objwrp, False)

@@ -41,7 +41,7 @@ Public Class UCImageList : Inherits System.Windows.Forms.UserControl
 
     Public Event GalWillChange()
 
-    ' Add Gallery
+    ' Add images
     Private Sub butFNSelUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butFNSelUp.Click
         Dim asFilesImg As String()
         Dim sFilename As String
@@ -116,10 +116,9 @@ Public Class UCImageList : Inherits System.Windows.Forms.UserControl
             gal.GetImageFileAt(i, sFilename, sDescImg, iEffectImages)
             Dim f As FileInfo
             f = New FileInfo(sFilename)
-            Dim sFileWOExt As String = f.Name
+            Dim sFileNameOnly As String = f.Name
             Dim li As ListViewItem
-            li = ListView1.Items.Add(sFileWOExt)
-            li.Tag = sFilename
+            li = ListView1.Items.Add(sFileNameOnly)
             li.Tag = iEffectImages
             li.SubItems.Add(sDescImg)
             li.SubItems.Add(GetEffectText(iEffectImages))
@@ -274,8 +273,7 @@ Public Class UCImageList : Inherits System.Windows.Forms.UserControl
         Dim i As Integer
         Dim count As Integer = cboApparitionEffect.Items.Count
         For i = 0 To count - 1
-            Dim node As New Node()
-            node = CType(cboApparitionEffect.Items(i), Node)
+            Dim node As Node = cboApparitionEffect.Items(i)
             If node.Value = id Then
                 effectText = node.Text
                 Exit For
@@ -299,9 +297,9 @@ Public Class UCImageList : Inherits System.Windows.Forms.UserControl
             gal.GetImageFileAt(i, sFilename, sDescImg, iEffectImages)
             Dim f As FileInfo
             f = New FileInfo(sFilename)
-            Dim sFileWOExt As String = f.Name
+            Dim sFileNameOnly As String = f.Name
             Dim li As ListViewItem
-            li = ListView1.Items.Add(sFileWOExt)
+            li = ListView1.Items.Add(sFileNameOnly)
             li.Tag = iEffectImages
             li.SubItems.Add(sDescImg)
             li.SubItems.Add(GetEffectText(iEffectImages))
@@ -318,7 +316,7 @@ Public Class UCImageList : Inherits System.Windows.Forms.UserControl
 
         For i = 0 To ListView1.SelectedItems.Count - 1
             Dim li As ListViewItem = ListView1.SelectedItems(i)
-            li.Tag() = node.Value
+            li.Tag = node.Value
             li.SubItems(2).Text = node.Text
             gal.SetImageSpecAt(li.Index, li.SubItems(1).Text, node.Value)
         Next
