@@ -701,15 +701,14 @@ Public Class OBJGal
 
             ' A taken name gets _1, _2 and so on, with the web file's extension, until the name and
             ' its thumbnail's name are free.
-            While IO.File.Exists(l_finalname) Or IO.File.Exists(l_finalname.Substring(0, l_finalname.LastIndexOf(".")) + "_thumb.jpg")
+            While IO.File.Exists(l_finalname) Or IO.File.Exists(ThumbFilenameOf(l_finalname))
                 l_finalname = l_pagepath + l_rootFilename + "_" + CStr(i) + IO.Path.GetExtension(l_webFilename)
                 i = i + 1
             End While
 
             l_webFilename = l_finalname
         End If
-        ' The thumbnail shares the web file's base name with "_thumb.jpg" added.
-        Dim l_thumbFilename As String = l_webFilename.Substring(0, l_webFilename.LastIndexOf(".")) + "_thumb.jpg"
+        Dim l_thumbFilename As String = ThumbFilenameOf(l_webFilename)
         IO.Directory.CreateDirectory(l_pagepath)
 
 
@@ -752,6 +751,11 @@ Public Class OBJGal
         m_images.Add(currImage)
 
         Return l_webFilename
+    End Function
+
+    ''' <summary>The thumbnail shares the web file's base name with "_thumb.jpg" added.</summary>
+    Private Function ThumbFilenameOf(ByVal webFilename As String) As String
+        Return webFilename.Substring(0, webFilename.LastIndexOf(".")) + "_thumb.jpg"
     End Function
 
     Public Sub RemoveImageFileAt(ByVal idx As Integer)
